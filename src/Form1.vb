@@ -3,8 +3,8 @@ Imports System.Threading
 Public Class Form1
 
     Private Sub RunToolCommand(ByVal arguments As String)
-        Using proc As Process = New Process()
-            proc.StartInfo.FileName = ""
+        Dim proc As Process = New Process()
+            proc.StartInfo.FileName = "Tool.exe"
             proc.StartInfo.Arguments = arguments
             ' UseShellExecute must be False for RedirectStandardOutput to be allowed.
             proc.StartInfo.UseShellExecute = False
@@ -13,7 +13,6 @@ Public Class Form1
             proc.Start()
             proc.BeginOutputReadLine()
             AddHandler proc.OutputDataReceived, AddressOf ToolOutputReceived
-        End Using
     End Sub
 
     Private Sub ToolOutputReceived(ByVal sender As Object, ByVal e As DataReceivedEventArgs)
@@ -41,7 +40,7 @@ Public Class Form1
     End Sub
 
     Private Sub RunSelectedProgram(ByVal arguments As String)
-        Using proc As Process = New Process()
+        Dim proc As Process = New Process()
             proc.StartInfo.FileName = TextBox2.Text
             proc.StartInfo.Arguments = arguments
             proc.StartInfo.UseShellExecute = False
@@ -50,7 +49,6 @@ Public Class Form1
             proc.Start()
             proc.BeginOutputReadLine()
             AddHandler proc.OutputDataReceived, AddressOf ProgramOutputReceived
-        End Using
     End Sub
 
     Private Sub ProgramOutputReceived(ByVal sender As Object, ByVal e As DataReceivedEventArgs)
