@@ -13,8 +13,10 @@ Public Module ProcessCheck
                 If String.Equals(proc.MainModule.ModuleName, exeFileName, StringComparison.OrdinalIgnoreCase) Then
                     Return True
                 End If
+            Catch ex As InvalidOperationException
+                ' The process ended meanwhile: it no longer runs.
             Catch ex As ComponentModel.Win32Exception
-                ' The process ended, or its module can't be read: it is not the one looked for.
+                ' Its module can't be read: it is not the one looked for.
             End Try
         Next
         Return False
