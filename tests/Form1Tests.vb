@@ -33,9 +33,8 @@ Public Class Form1Tests
         Return Process.Start(IO.Path.GetFullPath("fake-alsa-pcm.exe"))
     End Function
 
-    ' Form1 with the forwarding stand-in running and the watch showing it.
-    Private Shared Function OpenRunning(ByRef forwarding As Process) As Form1
-        forwarding = StartForwarding()
+    ' Form1 opened once forwarding runs, with the watch showing it.
+    Private Shared Function OpenRunning() As Form1
         Dim form As Form1 = Open()
         WaitFor(Function() form.Text = "转发进程已启动...")
         Return form
@@ -89,8 +88,8 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub J4_Button2RunsTheToolWithTheWorkingFolder()
-        Dim forwarding As Process = Nothing
-        Dim form As Form1 = OpenRunning(forwarding)
+        StartForwarding()
+        Dim form As Form1 = OpenRunning()
         form.Button2.PerformClick()
         WaitFor(Function() form.TextBox1.Text.Contains("Tool.exe " & Environment.CurrentDirectory))
         Close(form)
@@ -100,8 +99,8 @@ Public Class Form1Tests
     <InlineData(3, "中国文化 中国骄傲")>
     <InlineData(4, "请将安卓手机NFC感应部分卒至电脑旁边，无需USB连接")>
     Public Sub J5_J6_ButtonRunsTheToolAndShowsItsText(ByVal button As Integer, ByVal text As String)
-        Dim forwarding As Process = Nothing
-        Dim form As Form1 = OpenRunning(forwarding)
+        StartForwarding()
+        Dim form As Form1 = OpenRunning()
         CType(form.Controls("Button" & button), Button).PerformClick()
         Assert.Contains(text, form.TextBox1.Text)
         WaitFor(Function() form.TextBox1.Text.Contains("Tool.exe"))
@@ -110,8 +109,8 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub J7_Button5RunsTheToolAndThePickedProgram()
-        Dim forwarding As Process = Nothing
-        Dim form As Form1 = OpenRunning(forwarding)
+        StartForwarding()
+        Dim form As Form1 = OpenRunning()
         form.TextBox2.Text = IO.Path.GetFullPath("Tool.exe")
         form.Button5.PerformClick()
         Assert.Contains("正在准备转发...", form.TextBox1.Text)
@@ -123,8 +122,8 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub J8_Button6EndsForwarding()
-        Dim forwarding As Process = Nothing
-        Dim form As Form1 = OpenRunning(forwarding)
+        Dim forwarding As Process = StartForwarding()
+        Dim form As Form1 = OpenRunning()
         form.Button6.PerformClick()
         WaitFor(Function() forwarding.HasExited AndAlso IsStopped(form))
         Close(form)
@@ -132,8 +131,8 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub J9_ClosingEndsForwarding()
-        Dim forwarding As Process = Nothing
-        Dim form As Form1 = OpenRunning(forwarding)
+        Dim forwarding As Process = StartForwarding()
+        Dim form As Form1 = OpenRunning()
         Close(form)
         WaitFor(Function() forwarding.HasExited)
     End Sub
