@@ -4,15 +4,15 @@ Public Class Form1
 
     Private Sub RunToolCommand(ByVal arguments As String)
         Dim proc As Process = New Process()
-            proc.StartInfo.FileName = "Tool.exe"
-            proc.StartInfo.Arguments = arguments
-            ' UseShellExecute must be False for RedirectStandardOutput to be allowed.
-            proc.StartInfo.UseShellExecute = False
-            proc.StartInfo.CreateNoWindow = True
-            proc.StartInfo.RedirectStandardOutput = True
-            proc.Start()
-            proc.BeginOutputReadLine()
-            AddHandler proc.OutputDataReceived, AddressOf ToolOutputReceived
+        proc.StartInfo.FileName = "Tool.exe"
+        proc.StartInfo.Arguments = arguments
+        ' UseShellExecute must be False for RedirectStandardOutput to be allowed.
+        proc.StartInfo.UseShellExecute = False
+        proc.StartInfo.CreateNoWindow = True
+        proc.StartInfo.RedirectStandardOutput = True
+        AddHandler proc.OutputDataReceived, AddressOf ToolOutputReceived
+        proc.Start()
+        proc.BeginOutputReadLine()
     End Sub
 
     Private Sub ToolOutputReceived(ByVal sender As Object, ByVal e As DataReceivedEventArgs)
@@ -41,14 +41,14 @@ Public Class Form1
 
     Private Sub RunSelectedProgram(ByVal arguments As String)
         Dim proc As Process = New Process()
-            proc.StartInfo.FileName = TextBox2.Text
-            proc.StartInfo.Arguments = arguments
-            proc.StartInfo.UseShellExecute = False
-            proc.StartInfo.CreateNoWindow = True
-            proc.StartInfo.RedirectStandardOutput = True
-            proc.Start()
-            proc.BeginOutputReadLine()
-            AddHandler proc.OutputDataReceived, AddressOf ProgramOutputReceived
+        proc.StartInfo.FileName = TextBox2.Text
+        proc.StartInfo.Arguments = arguments
+        proc.StartInfo.UseShellExecute = False
+        proc.StartInfo.CreateNoWindow = True
+        proc.StartInfo.RedirectStandardOutput = True
+        AddHandler proc.OutputDataReceived, AddressOf ProgramOutputReceived
+        proc.Start()
+        proc.BeginOutputReadLine()
     End Sub
 
     Private Sub ProgramOutputReceived(ByVal sender As Object, ByVal e As DataReceivedEventArgs)
