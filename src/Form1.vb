@@ -67,23 +67,27 @@ Public Class Form1
     ''' and disables Button2 to Button6.
     ''' </summary>
     Private Sub CheckForwardingProcess()
-        If CheckApplicationIsRun("fake-alsa-pcm.exe") = True Then
-            Invoke(New VoidCallback(AddressOf SetRunningTitle))
-            Invoke(New VoidCallback(AddressOf EnableButton2))
-            Invoke(New VoidCallback(AddressOf EnableButton3))
-            Invoke(New VoidCallback(AddressOf EnableButton4))
-            Invoke(New VoidCallback(AddressOf EnableButton5))
-            Invoke(New VoidCallback(AddressOf EnableButton6))
-        Else
-            Invoke(New VoidCallback(AddressOf SetStoppedTitle))
-            Invoke(New VoidCallback(AddressOf ShowStoppedText))
-            Shell("Kill.exe", vbHide)
-            Invoke(New VoidCallback(AddressOf DisableButton2))
-            Invoke(New VoidCallback(AddressOf DisableButton3))
-            Invoke(New VoidCallback(AddressOf DisableButton4))
-            Invoke(New VoidCallback(AddressOf DisableButton5))
-            Invoke(New VoidCallback(AddressOf DisableButton6))
-        End If
+        Try
+            If CheckApplicationIsRun("fake-alsa-pcm.exe") = True Then
+                Invoke(New VoidCallback(AddressOf SetRunningTitle))
+                Invoke(New VoidCallback(AddressOf EnableButton2))
+                Invoke(New VoidCallback(AddressOf EnableButton3))
+                Invoke(New VoidCallback(AddressOf EnableButton4))
+                Invoke(New VoidCallback(AddressOf EnableButton5))
+                Invoke(New VoidCallback(AddressOf EnableButton6))
+            Else
+                Invoke(New VoidCallback(AddressOf SetStoppedTitle))
+                Invoke(New VoidCallback(AddressOf ShowStoppedText))
+                Shell("Kill.exe", vbHide)
+                Invoke(New VoidCallback(AddressOf DisableButton2))
+                Invoke(New VoidCallback(AddressOf DisableButton3))
+                Invoke(New VoidCallback(AddressOf DisableButton4))
+                Invoke(New VoidCallback(AddressOf DisableButton5))
+                Invoke(New VoidCallback(AddressOf DisableButton6))
+            End If
+        Catch ex As InvalidOperationException
+            ' The window was closed during the check, so Invoke has no form left to update.
+        End Try
     End Sub
 
     ''' <summary>
