@@ -16,25 +16,29 @@ Public Class Form1
     End Sub
 
     Private Sub ToolOutputReceived(ByVal sender As Object, ByVal e As DataReceivedEventArgs)
-        ' Output events arrive off the UI thread. This flag turns off the cross-thread check so
-        ' TextBox1 can be appended to directly.
+        ' Output events arrive off the UI thread. This flag turns off the cross-thread check, but
+        ' TextBox1 is still appended to through Invoke: a direct call from here can hang the window.
         Control.CheckForIllegalCrossThreadCalls = False
         ' e.Data is Nothing when the output stream ends. Empty lines are skipped as well.
         If Not String.IsNullOrEmpty(e.Data) Then
             Dim line As String = e.Data & Environment.NewLine
             If line <> "" Then
-                TextBox1.AppendText(line & "")
-                Dim firstKey As String = ""
-                Dim hasFirstKey As Boolean = InStr(line, firstKey) <> 0
-                Dim secondKey As String = ""
-                Dim hasSecondKey As Boolean = InStr(line, secondKey) <> 0
-                ' The second keyword is tested first, so a line containing both keywords gets only
-                ' the second keyword's text appended.
-                If hasSecondKey Then
-                    Invoke(New VoidCallback(AddressOf AppendSecondKeywordText))
-                ElseIf hasFirstKey Then
-                    Invoke(New VoidCallback(AddressOf AppendFirstKeywordText))
-                End If
+                Try
+                    Invoke(New VoidCallback(Sub() TextBox1.AppendText(line & "")))
+                    Dim firstKey As String = ""
+                    Dim hasFirstKey As Boolean = InStr(line, firstKey) <> 0
+                    Dim secondKey As String = ""
+                    Dim hasSecondKey As Boolean = InStr(line, secondKey) <> 0
+                    ' The second keyword is tested first, so a line containing both keywords gets only
+                    ' the second keyword's text appended.
+                    If hasSecondKey Then
+                        Invoke(New VoidCallback(AddressOf AppendSecondKeywordText))
+                    ElseIf hasFirstKey Then
+                        Invoke(New VoidCallback(AddressOf AppendFirstKeywordText))
+                    End If
+                Catch ex As InvalidOperationException
+                    ' The window closed while the tool still printed: no form is left to update.
+                End Try
             End If
         End If
     End Sub
@@ -56,7 +60,11 @@ Public Class Form1
         If Not String.IsNullOrEmpty(e.Data) Then
             Dim line As String = e.Data & Environment.NewLine
             If line <> "" Then
-                TextBox1.AppendText(line & "")
+                Try
+                    Invoke(New VoidCallback(Sub() TextBox1.AppendText(line & "")))
+                Catch ex As InvalidOperationException
+                    ' The window closed while the program still printed: no form is left to update.
+                End Try
             End If
         End If
     End Sub

@@ -108,6 +108,29 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub J5_ToolOutputStillReachesTheLogOnceItScrolls()
+        StartForwarding()
+        Dim form As Form1 = OpenRunning()
+        ' Thirty runs overfill the log box. They are clicked under a message loop like the
+        ' program's own, which reads the display while the output arrives.
+        Dim ticks As Integer = 0
+        Dim clicks As New Timer With {.Interval = 100}
+        AddHandler clicks.Tick, Sub()
+                                    ticks += 1
+                                    If ticks <= 30 Then
+                                        form.Button3.PerformClick()
+                                    Else
+                                        clicks.Stop()
+                                        Application.ExitThread()
+                                    End If
+                                End Sub
+        clicks.Start()
+        Application.Run()
+        WaitFor(Function() form.TextBox1.Text.Split({"Tool.exe"}, StringSplitOptions.None).Length = 31)
+        Close(form)
+    End Sub
+
+    <Fact>
     Public Sub J7_Button5RunsTheToolAndThePickedProgram()
         StartForwarding()
         Dim form As Form1 = OpenRunning()
