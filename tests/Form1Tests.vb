@@ -51,7 +51,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub J1_OpensWithTitleIconAndTheSavedPath()
+    Public Sub OpensWithTitleIconAndTheSavedPath()
         安卓投屏音频转发.My.Settings.路径 = "/opt/audio/player"
         Dim form As Form1 = 安卓投屏音频转发.My.MyProject.Forms.Form1
         Assert.Equal("安卓投屏音频转发", form.Text)
@@ -63,7 +63,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub J2_WatchFollowsTheForwardingProcess()
+    Public Sub WatchFollowsTheForwardingProcess()
         Dim form As Form1 = Open()
         WaitFor(Function() IsStopped(form))
         Assert.Equal("转发进程已结束", form.TextBox1.Text)
@@ -75,7 +75,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub J3_PathIsSavedKeptWhenClearedAndBackInANewForm1()
+    Public Sub PathIsSavedKeptWhenClearedAndBackInANewForm1()
         Dim form As Form1 = Open()
         form.TextBox2.Text = "/opt/audio/output.exe"
         form.TextBox2.Text = ""
@@ -87,7 +87,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub J4_Button2RunsTheToolWithTheWorkingFolder()
+    Public Sub Button2RunsTheToolWithTheWorkingFolder()
         StartForwarding()
         Dim form As Form1 = OpenRunning()
         form.Button2.PerformClick()
@@ -98,7 +98,7 @@ Public Class Form1Tests
     <Theory>
     <InlineData(3, "中国文化 中国骄傲")>
     <InlineData(4, "请将安卓手机NFC感应部分卒至电脑旁边，无需USB连接")>
-    Public Sub J5_J6_ButtonRunsTheToolAndShowsItsText(ByVal button As Integer, ByVal text As String)
+    Public Sub Buttons3And4RunTheToolAndShowTheirText(ByVal button As Integer, ByVal text As String)
         StartForwarding()
         Dim form As Form1 = OpenRunning()
         CType(form.Controls("Button" & button), Button).PerformClick()
@@ -108,7 +108,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub J5_ToolOutputStillReachesTheLogOnceItScrolls()
+    Public Sub ToolOutputStillReachesTheLogOnceItScrolls()
         StartForwarding()
         Dim form As Form1 = OpenRunning()
         ' Thirty runs overfill the log box. They are clicked under a message loop like the
@@ -131,7 +131,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub J7_Button5RunsTheToolAndThePickedProgram()
+    Public Sub Button5RunsTheToolAndThePickedProgram()
         StartForwarding()
         Dim form As Form1 = OpenRunning()
         form.TextBox2.Text = IO.Path.GetFullPath("Tool.exe")
@@ -144,7 +144,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub J8_Button6EndsForwarding()
+    Public Sub Button6EndsForwarding()
         Dim forwarding As Process = StartForwarding()
         Dim form As Form1 = OpenRunning()
         form.Button6.PerformClick()
@@ -153,7 +153,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub J9_ClosingEndsForwarding()
+    Public Sub ClosingEndsForwarding()
         Dim forwarding As Process = StartForwarding()
         Dim form As Form1 = OpenRunning()
         Close(form)
